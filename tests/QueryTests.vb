@@ -18,6 +18,7 @@ Public Class QueryTests
             Find(Of TextBox)(form, "txtXML").Text = "<a>" & vbLf & "  <b> 1 </b>" & vbLf & "</a>"
             Dim xpath = Find(Of TextBox)(form, "txtXpath")
             xpath.Text = "/a"
+            ' &H100 is WM_KEYDOWN: the key goes through the form's dialog-key handling as a typed one does.
             xpath.PreProcessMessage(Message.Create(xpath.Handle, &H100, New IntPtr(Keys.Enter), IntPtr.Zero))
 
             Assert.Equal("<a>" & vbLf & "  <b> 1 </b>" & vbLf & "</a>" & vbCrLf, Find(Of TextBox)(form, "txtResult").Text)

@@ -20,7 +20,9 @@ Public Class StartTests
 
         Assert.IsType(Of frmMain)(opened)
         Assert.Equal("CYLARIA XPath Tester", opened.Text)
+        ' The placeholder icon from the form's resources is blank: 16 by 16 transparent pixels.
         Assert.Equal(New Size(16, 16), opened.Icon.Size)
+        Assert.Equal(Of Byte)(0, opened.Icon.ToBitmap().GetPixel(8, 8).A)
         Assert.True(opened.IsDisposed)
     End Sub
 End Class
