@@ -79,9 +79,9 @@ Public Class frmMain
         ' With the name blank, a cancelled dialog leaves it blank and loading is skipped.
         OpenXML.FileName = ""
         OpenXML.ShowDialog()
-        txtXML.Text = ""
 
         If Trim(OpenXML.FileName) <> "" Then
+            txtXML.Text = ""
             tmpXmlDoc = New xmlDocument()
 
             Try

@@ -24,7 +24,7 @@ Public Class OpenFileTests
     End Sub
 
     <Fact>
-    Public Sub FileThatIsNotXmlResetsResultAndCancelLeavesXmlEmpty()
+    Public Sub FileThatIsNotXmlResetsResultAndCancelKeepsXml()
         Dim path = IO.Path.GetTempFileName()
         File.WriteAllText(path, "not xml")
         Using form = OpenMainForm()
@@ -36,7 +36,7 @@ Public Class OpenFileTests
 
             Find(Of TextBox)(form, "txtXML").Text = "<a/>"
             Assert.Null(Press(form, "btnOpenFile", Sub(dialog) CType(dialog.CancelButton, Button).PerformClick()))
-            Assert.Equal("", Find(Of TextBox)(form, "txtXML").Text)
+            Assert.Equal("<a/>", Find(Of TextBox)(form, "txtXML").Text)
         End Using
         File.Delete(path)
     End Sub
