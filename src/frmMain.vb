@@ -103,6 +103,7 @@ Public Class frmMain
     Private Sub btnOnlineXML_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOnlineXML.Click
         Dim strDefaultText As String
         Dim strResult As String
+        Dim myResp As HttpWebResponse = Nothing
 
         strDefaultText = "http://"
 
@@ -117,7 +118,6 @@ Public Class frmMain
             Try
                 Me.Cursor = Cursors.WaitCursor
                 Dim myReq As HttpWebRequest
-                Dim myResp As HttpWebResponse
                 Dim myStream As Stream
                 Dim myReader As StreamReader
                 Dim strTmpResult As String
@@ -141,8 +141,12 @@ Public Class frmMain
             Catch ex As Exception
                 MsgBox("Fail to retrieve information from " & vbCrLf & strResult & vbCrLf & "due to execpetion as follow " & vbCrLf & ex.Message)
             Finally
-                ' Restores the cursor on both success and failure.
+                ' Restores the cursor and closes the response, with its stream, on both success
+                ' and failure.
                 Me.Cursor = Cursors.Arrow
+                If myResp IsNot Nothing Then
+                    myResp.Close()
+                End If
             End Try
         End If
     End Sub

@@ -25,6 +25,7 @@ Public Class OnlineXmlTests
         server.BeginGetContext(AddressOf Serve, Nothing)
         If context.Request.Url.AbsolutePath = "/a.xml" Then
             Dim body = Encoding.UTF8.GetBytes("<a><b>1</b></a>")
+            context.Response.ContentLength64 = body.Length
             context.Response.OutputStream.Write(body, 0, body.Length)
         Else
             context.Response.StatusCode = 404
@@ -47,7 +48,11 @@ Public Class OnlineXmlTests
     <Fact>
     Public Sub GetsXmlFromUrl()
         Using form = OpenMainForm()
-            Assert.Null(Press(form, "btnOnlineXML", Enter(address & "a.xml")))
+            ' Two connections to a host are allowed at once, so a third fetch waits for one of
+            ' them to be released.
+            For i = 1 To 3
+                Assert.Null(Press(form, "btnOnlineXML", Enter(address & "a.xml")))
+            Next
 
             Assert.Equal("<a><b>1</b></a>", Find(Of TextBox)(form, "txtXML").Text)
         End Using
