@@ -182,9 +182,9 @@ Public Class frmMain
 
         'IDEALLY SHOULD ONLY SHOWING 10 most recent entries
         If UBound(history) > 10 Then
-            ' Lists from the newest index down to y, so with UBound 15, y is 5 and indexes 15
-            ' to 5 are shown, newest first.
-            y = UBound(history) - 10
+            ' Lists from the newest index down to y, so with UBound 15, y is 6 and indexes 15
+            ' to 6 are shown, newest first.
+            y = UBound(history) - 9
         Else
             y = 1
         End If

@@ -30,7 +30,7 @@ Public Class HistoryTests
                 Query(form, "//b[" & i & " > 0]")
             Next
 
-            Dim expected = Enumerable.Range(2, 11).Reverse().Select(Function(i) "//b[" & i & " > 0]").ToArray()
+            Dim expected = Enumerable.Range(3, 10).Reverse().Select(Function(i) "//b[" & i & " > 0]").ToArray()
             Assert.Equal(expected, Entries(form))
         End Using
     End Sub
