@@ -50,7 +50,7 @@ Public Class frmMain
                 If xTmpResult = 0 Then
                     ' Clears the result and restores black text, so no text stays white on the
                     ' red background.
-                    ResetTxtXML()
+                    ResetTxtResult()
 
                     txtResult.BackColor = Color.Red
                 Else
@@ -95,7 +95,7 @@ Public Class frmMain
                 MsgBox("Fail to load XML")
 
                 'reset result color and text
-                ResetTxtXML()
+                ResetTxtResult()
             End Try
         End If
     End Sub
@@ -113,7 +113,7 @@ Public Class frmMain
             strResult = ""
 
             'reset result color and text
-            ResetTxtXML()
+            ResetTxtResult()
         Else
             Try
                 Me.Cursor = Cursors.WaitCursor
@@ -151,7 +151,7 @@ Public Class frmMain
         End If
     End Sub
 
-    Private Sub ResetTxtXML()
+    Private Sub ResetTxtResult()
         txtResult.Text = ""
 
         'reset result color 
@@ -214,8 +214,8 @@ Public Class frmMain
     Private Sub cmHistory_Event(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Only menu item clicks copy their text into the query box.
         If sender.GetType.ToString = "System.Windows.Forms.ToolStripMenuItem" Then
-            Dim fromLua As ToolStripItem = CType(sender, ToolStripItem)
-            txtXpath.Text = fromLua.Text
+            Dim menuItem As ToolStripItem = CType(sender, ToolStripItem)
+            txtXpath.Text = menuItem.Text
         End If
     End Sub
 End Class
