@@ -4,7 +4,7 @@ Imports System.Net
 
 
 Public Class frmMain
-    Dim XmlDoc As xmlDocument
+    Dim XmlDoc As XmlDocument
     Dim history() As String
 
     Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -15,12 +15,12 @@ Public Class frmMain
 
     Private Sub btnUseXPath_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUseXPath.Click
         Dim xNode As XmlNode
-        Dim XmlResult As xmlNodeList
+        Dim XmlResult As XmlNodeList
         Dim xTmpResult As Integer
 
         If Trim(txtXpath.Text) <> "" Then
             Try
-                XmlDoc = New xmlDocument()
+                XmlDoc = New XmlDocument()
 
                 ' Keeps external DTDs and entities from being fetched while the pasted text is
                 ' parsed.
@@ -75,14 +75,14 @@ Public Class frmMain
     End Sub
 
     Private Sub btnOpenFile_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpenFile.Click
-        Dim tmpXmlDoc As xmlDocument
+        Dim tmpXmlDoc As XmlDocument
         ' With the name blank, a cancelled dialog leaves it blank and loading is skipped.
         OpenXML.FileName = ""
         OpenXML.ShowDialog()
 
         If Trim(OpenXML.FileName) <> "" Then
             txtXML.Text = ""
-            tmpXmlDoc = New xmlDocument()
+            tmpXmlDoc = New XmlDocument()
 
             Try
                 tmpXmlDoc.XmlResolver = Nothing
