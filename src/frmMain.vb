@@ -43,7 +43,7 @@ Public Class frmMain
                     xTmpResult = xTmpResult + 1
 
                     'to format the string to become human readable
-                    txtResult.Text += xNode.OuterXml.ToString & vbCrLf
+                    txtResult.Text += xNode.OuterXml & vbCrLf
                 Next
 
                 'reset color and result if there is error
@@ -120,7 +120,6 @@ Public Class frmMain
                 Dim myReq As HttpWebRequest
                 Dim myStream As Stream
                 Dim myReader As StreamReader
-                Dim strTmpResult As String
 
                 myReq = HttpWebRequest.Create(strResult)
                 myResp = myReq.GetResponse()
@@ -130,11 +129,8 @@ Public Class frmMain
                 If myResp.StatusCode = HttpStatusCode.OK Then
                     myStream = myResp.GetResponseStream()
                     myReader = New StreamReader(myStream)
-                    strTmpResult = ""
 
-                    strTmpResult = myReader.ReadToEnd()
-
-                    txtXML.Text = strTmpResult
+                    txtXML.Text = myReader.ReadToEnd()
                 Else
                     MsgBox("Fail to retrieve information from " & vbCrLf & strResult)
                 End If
