@@ -16,7 +16,7 @@ Public Class frmMain
     Private Sub btnUseXPath_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUseXPath.Click
         Dim xNode As XmlNode
         Dim XmlResult As XmlNodeList
-        Dim xTmpResult As Integer
+        Dim resultCount As Integer
 
         If Trim(txtXpath.Text) <> "" Then
             Try
@@ -36,18 +36,18 @@ Public Class frmMain
                     Exit Sub
                 End If
 
-                xTmpResult = 0
+                resultCount = 0
                 txtResult.Text = ""
 
                 For Each xNode In XmlResult
-                    xTmpResult = xTmpResult + 1
+                    resultCount = resultCount + 1
 
                     'to format the string to become human readable
                     txtResult.Text += xNode.OuterXml & vbCrLf
                 Next
 
                 'reset color and result if there is error
-                If xTmpResult = 0 Then
+                If resultCount = 0 Then
                     ' Clears the result and restores black text, so no text stays white on the
                     ' red background.
                     ResetTxtResult()
