@@ -176,7 +176,7 @@ Public Class frmMain
         Dim x As Integer
         Dim y As Integer
 
-        'IDEALLY SHOULD ONLY SHOWING 10 most recent entries
+        'only show the 10 most recent entries
         If UBound(history) > 10 Then
             ' Lists from the newest index down to y, so with UBound 15, y is 6 and indexes 15
             ' to 6 are shown, newest first.
